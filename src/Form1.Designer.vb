@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Form1
     Inherits System.Windows.Forms.Form
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
 
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
@@ -607,4 +623,55 @@ Partial Class Form1
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents Global_DownloadProgressTimer As System.Windows.Forms.Timer
+    Friend WithEvents Global_Button_Next As MIVENIX.BufferedButton
+    Friend WithEvents Global_Button_Cancel As MIVENIX.BufferedButton
+    Friend WithEvents Global_Panel_ButtonHolder As System.Windows.Forms.Panel
+    Friend WithEvents Global_Button_Options As MIVENIX.BufferedButton
+    Friend WithEvents Global_Button_Back As MIVENIX.BufferedButton
+    Friend WithEvents Global_DialogControl1 As MIVENIX.DialogControl
+    Friend WithEvents DialogPage1_GetInfos As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP1_Label1 As MIVENIX.BufferedLabel
+    Friend WithEvents DP1_ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents DialogPage10_Express As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP10_Label_Headline As MIVENIX.BufferedLabel
+    Friend WithEvents DP10_LinkLabel_AGBs As System.Windows.Forms.LinkLabel
+    Friend WithEvents DP10_RadioButton_Custom As System.Windows.Forms.RadioButton
+    Friend WithEvents DP10_Label_ExpressText As MIVENIX.BufferedLabel
+    Friend WithEvents DP10_RadioButton_Express As System.Windows.Forms.RadioButton
+    Friend WithEvents DialogPage2_Welcome As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP2_Panel_LabelHolder As System.Windows.Forms.Panel
+    Friend WithEvents DP2_Label5 As MIVENIX.BufferedLabel
+    Friend WithEvents DP2_Label_AGB As MIVENIX.BufferedLabel
+    Friend WithEvents DP2_Label4 As MIVENIX.BufferedLabel
+    Friend WithEvents DP2_Label3 As MIVENIX.BufferedLabel
+    Friend WithEvents DP2_Panel_Left As System.Windows.Forms.Panel
+    Friend WithEvents DP2_SoftwareNameLabel As MIVENIX.BufferedLabel
+    Friend WithEvents DP2_Label1 As MIVENIX.BufferedLabel
+    Friend WithEvents DialogPage5_ExtraPRSite As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP5_Panel_PageAd As System.Windows.Forms.Panel
+    Friend WithEvents DialogPage9_Wait As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP9_Panel_Left As System.Windows.Forms.Panel
+    Friend WithEvents DP9_Label1 As MIVENIX.BufferedLabel
+    Friend WithEvents DP9_Progressbar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents DialogPage11_SaveAs As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP11_Button_SearchFolder As MIVENIX.BufferedButton
+    Friend WithEvents DP11_TextBox_Folder As System.Windows.Forms.TextBox
+    Friend WithEvents DP11_CheckBox_SaveAsZip As System.Windows.Forms.CheckBox
+    Friend WithEvents DP11_CheckBox_OpenFolder As System.Windows.Forms.CheckBox
+    Friend WithEvents DP11_Label_Headline As MIVENIX.BufferedLabel
+    Friend WithEvents DP11_PictureBox_Icon As System.Windows.Forms.PictureBox
+    Friend WithEvents DialogPage7_DownloadAndSetups As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP7_Panel_WebBrowserHolder As System.Windows.Forms.Panel
+    Friend WithEvents DP7_WebBrowser_ByPassAd As System.Windows.Forms.WebBrowser
+    Friend WithEvents DP7_DownloadProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents DP7_Label2 As MIVENIX.BufferedLabel
+    Friend WithEvents DP7_Label_Headline As MIVENIX.BufferedLabel
+    Friend WithEvents DialogPage3_SelectInstalls As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DialogPage4_Options As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DialogPage8_Finish As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP8_Label_FinishedText As MIVENIX.BufferedLabel
+    Friend WithEvents DialogPage6_SetupAGBs As MIVENIX.DialogControl.DialogPage
+    Friend WithEvents DP6_RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents Global_DownloadStartTimer As System.Windows.Forms.Timer
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Panel für die Anzeige der Optionen zum aktuellen Bereich mit ausklappbaren unterpunkten
 ''' </summary>
-Public Class contentPanel
+Partial Public Class contentPanel
     Inherits Panel
     ''' <summary>
     ''' Top of the highlight bar in panel pixels; MouseMove sets it to a row's y minus 3. It starts
