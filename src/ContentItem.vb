@@ -20,6 +20,11 @@ Public Class ContentItem
     Public AdPlace As String = ""
     Public Options_AGB_Type As String = ""
     Public Options_AGB_URL As String = ""
+    ''' <summary>
+    ''' Adresse des Setups; angekreuzte Einträge mit Adresse werden heruntergeladen und gestartet.
+    ''' </summary>
+    Public DownloadURL As String = ""
+    Public StartParams As String = ""
 
     Public ReadOnly Property HasSubMenu() As Boolean
         Get
