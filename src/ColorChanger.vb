@@ -159,9 +159,9 @@ Public Class ColorChanger
     ''' </summary>
     Public Shared Function SetHue(c As Color, Hue As Single) As Color
         Dim o_hsb As HSB
-        o_hsb.B = c.GetBrightness()
+        o_hsb.B = Math.Max(c.R, Math.Max(c.G, c.B)) / 255
         o_hsb.H = Hue
-        o_hsb.S = c.GetSaturation()
+        o_hsb.S = If(o_hsb.B = 0, 0, 1 - Math.Min(c.R, Math.Min(c.G, c.B)) / 255 / o_hsb.B)
 
         Dim o_rgb As RGB = HSL_to_RGB(o_hsb.H, o_hsb.S, o_hsb.B)
         Return Color.FromArgb(o_rgb.Red, o_rgb.Green, o_rgb.Blue)

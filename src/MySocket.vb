@@ -180,11 +180,13 @@ Public Class MySocket
         End Sub
 
         Private Sub CloseMyClient()
-            ' Stream und TCP-Client schließen und auf nothing setzen
+            ' Stream und TCP-Client schließen und auf nothing setzen; zuerst auf nothing, damit
+            ' DoReceive einen Abbruch durch DisConnect daran erkennt
             On Error Resume Next
-            MyClient.GetStream().Close()
-            MyClient.Close()
+            Dim ClosingClient As TcpClient = MyClient
             MyClient = Nothing
+            ClosingClient.GetStream().Close()
+            ClosingClient.Close()
         End Sub
 
         Private Sub DoReceive(ByVal ar As IAsyncResult)
