@@ -77,7 +77,7 @@ Public Class MySocket
                 Return MyProperties(key)
             End Get
             Set(ByVal value As Object)
-                If MyProperties(key) Is Nothing Then
+                If Not MyProperties.ContainsKey(key) Then
                     MyProperties.Add(key, value)
                 Else
                     MyProperties(key) = value

@@ -67,6 +67,13 @@ Public Class MySocketTests
     End Sub
 
     <Fact>
+    Public Sub APropertySetToNothingCanBeSetAgain()
+        Client("user") = Nothing
+        Client("user") = "anna"
+        Assert.Equal("anna", Client("user"))
+    End Sub
+
+    <Fact>
     Public Sub WithoutProtocolDataArrivesAsSent()
         Connect(MySocket.DataProtocol.None)
         NextEvent()
