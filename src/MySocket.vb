@@ -236,6 +236,7 @@ Public Class MySocket
                 End If
 
                 If MyProtocol = DataProtocol.SplitPackets Then
+L3:
                     Do
                         If Mid(strReadBuffer, 1, Len(MySplitPacketStart)) = MySplitPacketStart Then
                             If InStr(Len(MySplitPacketStart) + 1, strReadBuffer, MySplitPacketEnd) > 0 Then
@@ -261,7 +262,7 @@ L0:
                     If Len(strReadBuffer) >= Len(MySplitPacketStart) Then
                         If Mid(strReadBuffer, 1, Len(MySplitPacketStart)) <> MySplitPacketStart Then
                             strReadBuffer = Mid(strReadBuffer, 2)
-                            Exit Sub
+                            GoTo L3
                         End If
                     End If
                     Exit Sub
