@@ -126,9 +126,14 @@ Public Class ColorChanger
                 ' Only the magnitude is passed on as opacity; the sign has already chosen black.
                 WhiteAlpha *= -1
             End If
+            g2.Dispose()
+            Dim plain As Bitmap = tmp2
             tmp2 = SetImageAlpha(tmp2, WhiteAlpha)
+            plain.Dispose()
             Dim gr As Graphics = Graphics.FromImage(tmp)
             gr.DrawImage(tmp2, 0, 0, tmp2.Width, tmp2.Height)
+            gr.Dispose()
+            tmp2.Dispose()
         End If
         Return tmp
 

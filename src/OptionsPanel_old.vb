@@ -85,6 +85,7 @@ Public Class OptionsPanel_old
                                     ' width agrees with the drawn name. The Single width is
                                     ' rounded to Integer here just as in Paint.
                                     Dim l1 As Integer = gr.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                    gr.Dispose()
 
                                     'Mouse
                                     If e.X > X + 2 And e.X < X + 16 + l1 And e.Y > Y + 1 And e.Y < Y + 14 Then
@@ -112,6 +113,7 @@ Public Class OptionsPanel_old
                                         If InStr(zield, " ") = 0 And Mid(LCase(zield), 1, 7) = "http://" Then
                                             Dim gr2 As Graphics = Me.CreateGraphics
                                             Dim l2 As Integer = gr2.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                            gr2.Dispose()
                                             ' The link area starts 8 px after the name and is 32
                                             ' px wide, matching where Paint draws the label. For a
                                             ' name 60 px wide it covers 213 to 243 across and Y +
@@ -153,6 +155,7 @@ Public Class OptionsPanel_old
                                     'Size
                                     Dim gr As Graphics = Me.CreateGraphics
                                     Dim l1 As Integer = gr.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                    gr.Dispose()
 
                                     'Mouse
                                     If e.X > X + 2 And e.X < X + 16 + l1 And e.Y > Y + 1 And e.Y < Y + 14 Then
@@ -176,6 +179,7 @@ Public Class OptionsPanel_old
                                         If InStr(zield, " ") = 0 And Mid(LCase(zield), 1, 7) = "http://" Then
                                             Dim gr2 As Graphics = Me.CreateGraphics
                                             Dim l2 As Integer = gr2.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                            gr2.Dispose()
                                             If e.X > X + 16 + l2 + 8 And e.X < X + 16 + l2 + 40 And e.Y > Y And e.Y < Y + 12 Then
                                                 Process.Start(zield)
                                                 Exit Sub
@@ -261,6 +265,7 @@ Public Class OptionsPanel_old
                                     If InStr(zield, " ") = 0 And Mid(LCase(zield), 1, 7) = "http://" Then
                                         Dim gr As Graphics = Me.CreateGraphics
                                         Dim l2 As Integer = gr.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                        gr.Dispose()
                                         If e.X > X + 16 + l2 + 8 And e.X < X + 16 + l2 + 40 And e.Y > Y And e.Y < Y + 12 Then
                                             ' Exit Sub skips the reset below, so the hand stays
                                             ' while the pointer is over a link label.
@@ -308,6 +313,7 @@ Public Class OptionsPanel_old
                                     If InStr(zield, " ") = 0 And Mid(LCase(zield), 1, 7) = "http://" Then
                                         Dim gr As Graphics = Me.CreateGraphics
                                         Dim l2 As Integer = gr.MeasureString(MyParent.fci(c).Name, BSf).Width
+                                        gr.Dispose()
                                         If e.X > X + 16 + l2 + 8 And e.X < X + 16 + l2 + 40 And e.Y > Y And e.Y < Y + 12 Then
                                             If Me.Cursor <> Cursors.Hand Then Me.Cursor = Cursors.Hand
                                             Exit Sub

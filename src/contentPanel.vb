@@ -573,6 +573,9 @@ Partial Public Class contentPanel
                 End If
             End If
         End If
+        f14.Dispose()
+        f12b.Dispose()
+        f14r.Dispose()
     End Sub
 
     ''' <summary>
