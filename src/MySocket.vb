@@ -39,8 +39,8 @@ Public Class MySocket
     Public Class Client
         'Ereignisse
         Public Event OnConnect()
-        Public Event OnDisconnect(ByVal Reason As MIVENIX.MySocket.DisconnectReason)
-        Public Event OnDataReceived(ByVal Data As String, ByVal DataType As MySocket.DataProtocol)
+        Public Event OnDisconnect(ByVal Reason As DisconnectReason)
+        Public Event OnDataReceived(ByVal Data As String, ByVal DataType As DataProtocol)
         Public Event OnBinaryPacketReceived(ByVal Channel As Byte, ByVal MainCMD As Byte, ByVal SubCMD As Byte, ByVal objlist As List(Of BinaryObject))
 
         ' Private Felder
@@ -348,7 +348,7 @@ L2:
                                 Dim DataWork As String = Mid(strReadBuffer, 6, Size)
                                 Dim Decrypted As String = ""
                                 Try
-                                    Decrypted = Encrypt(DataWork, BinaryPassword)
+                                    Decrypted = Decrypt(DataWork, BinaryPassword)
                                 Catch ex As Exception
                                     DisConnect()
                                     strReadBuffer = ""
@@ -433,13 +433,12 @@ L2:
             cs.Write(dataB, 0, dataB.Length)
             cs.FlushFinalBlock()
             cryptData = m.ToArray()
-            Crypt = ""
             Crypt = System.Text.Encoding.Default.GetString(cryptData)
             cs.Close()
             des.Clear()
         End Function
 
-        Private Function Encrypt(ByVal CryptedData As String, ByVal PassWord As String) As String
+        Private Function Decrypt(ByVal CryptedData As String, ByVal PassWord As String) As String
             Try
                 ' DES-Provider erzeugen
                 Dim DESProvider As New System.Security.Cryptography.DESCryptoServiceProvider
@@ -461,12 +460,10 @@ L2:
                 ' i = Anzahl gelesener Bytes
                 i = cryptStream.Read(cryptDestination, 0, cryptDestination.Length)
                 ' entschlüsselten Wert zurückgeben
-                Dim Temp As String = ""
                 ' ByteArray cryptDestination von Start byte 0 alle Bytes bis i umwandeln
-                Temp = System.Text.Encoding.Default.GetString(cryptDestination, 0, i)
+                Decrypt = System.Text.Encoding.Default.GetString(cryptDestination, 0, i)
                 cryptStream.Close()
                 DESProvider.Clear()
-                Encrypt = Temp
             Catch ex As Exception
                 Throw New Exception(ex.Message)
             End Try
