@@ -168,7 +168,7 @@ Public Class ColorChanger
         o_hsb.H = Hue
         o_hsb.S = If(o_hsb.B = 0, 0, 1 - Math.Min(c.R, Math.Min(c.G, c.B)) / 255 / o_hsb.B)
 
-        Dim o_rgb As RGB = HSL_to_RGB(o_hsb.H, o_hsb.S, o_hsb.B)
+        Dim o_rgb As RGB = HSB_to_RGB(o_hsb.H, o_hsb.S, o_hsb.B)
         Return Color.FromArgb(o_rgb.Red, o_rgb.Green, o_rgb.Blue)
     End Function
 
@@ -176,7 +176,7 @@ Public Class ColorChanger
     ''' H is in degrees and S and B are 0..1. Each channel comes out as 0..255. For example, H=120,
     ''' S=1, B=1 gives temp 2 and I 2, which is (0, 255, 0).
     ''' </summary>
-    Public Shared Function HSL_to_RGB(ByVal H As Single, ByVal S As Single, ByVal B As Single) As RGB
+    Public Shared Function HSB_to_RGB(ByVal H As Single, ByVal S As Single, ByVal B As Single) As RGB
         Dim result As RGB
         Dim h_temp As Single
         Dim s_temp As Single

@@ -52,12 +52,12 @@ Public Class ColorChangerTests
     Public Sub HslToRgbCoversEverySector()
         Dim expected As Color() = {Color.Red, Color.Yellow, Color.Lime, Color.Cyan, Color.FromArgb(0, 0, 255), Color.Magenta, Color.Red}
         For sector As Integer = 0 To 6
-            Dim rgb As ColorChanger.RGB = ColorChanger.HSL_to_RGB(sector * 60, 1, 1)
+            Dim rgb As ColorChanger.RGB = ColorChanger.HSB_to_RGB(sector * 60, 1, 1)
             Near(expected(sector), Color.FromArgb(rgb.Red, rgb.Green, rgb.Blue))
         Next
-        Dim between As ColorChanger.RGB = ColorChanger.HSL_to_RGB(210, 1, 1)
+        Dim between As ColorChanger.RGB = ColorChanger.HSB_to_RGB(210, 1, 1)
         Near(Color.FromArgb(0, 128, 255), Color.FromArgb(between.Red, between.Green, between.Blue))
-        Dim grey As ColorChanger.RGB = ColorChanger.HSL_to_RGB(123, 0, 0.5)
+        Dim grey As ColorChanger.RGB = ColorChanger.HSB_to_RGB(123, 0, 0.5)
         Near(Color.FromArgb(128, 128, 128), Color.FromArgb(grey.Red, grey.Green, grey.Blue))
     End Sub
 End Class
