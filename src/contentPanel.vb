@@ -149,9 +149,6 @@ Partial Public Class contentPanel
         Dim y As Integer = 16
         Dim x As Integer = 16
         Dim z As Integer = 16
-        Dim f14 As Font = New Font(FontName, 16, FontStyle.Underline, GraphicsUnit.Pixel)
-        Dim f12b As Font = New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
-        Dim f14r As Font = New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
         If MyParent IsNot Nothing Then
             'Header
             If Not MyParent.ci Is Nothing Then
@@ -400,9 +397,6 @@ Partial Public Class contentPanel
         Dim y As Integer = 16
         Dim x As Integer = 16
         Dim z As Integer = 16
-        Dim f14 As Font = New Font(FontName, 16, FontStyle.Underline, GraphicsUnit.Pixel)
-        Dim f12b As Font = New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
-        Dim f14r As Font = New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
         If MyParent IsNot Nothing Then
             'Header
             If Not MyParent.ci Is Nothing Then
@@ -421,7 +415,6 @@ Partial Public Class contentPanel
                             End If
                         End If
                     Next
-                    Dim DY As Integer = 0
                     Dim HasPfeil As Boolean = False
                     If MyParent.ci.HasSubMenu Or hInvis Then
                         ' Records that the pointer is on an arrow this move, so the reset at the
@@ -433,7 +426,6 @@ Partial Public Class contentPanel
                                 Me.Refresh()
                             End If
                         End If
-                        DY = 12
                     End If
                     ' A hover on the section row puts the bar at 29 (32 - 3) and shows the
                     ' section's info; the caption line above has no hover.
@@ -499,7 +491,6 @@ Partial Public Class contentPanel
                                         Me.Refresh()
                                     End If
                                 End If
-                                DY = 12
                             End If
                             ' The bar sits 3 pixels above the row's top, at y - 3, and the
                             ' feature's data is loaded with index i + 1.
@@ -544,7 +535,6 @@ Partial Public Class contentPanel
                                         Me.Refresh()
                                     End If
                                 End If
-                                DY = 12
                             End If
                             ' Same row hover as for urgent features; sub-rows below are skipped.
                             If e.X > x And e.X < 300 And e.Y > y And e.Y < y + 16 Then
@@ -573,9 +563,6 @@ Partial Public Class contentPanel
                 End If
             End If
         End If
-        f14.Dispose()
-        f12b.Dispose()
-        f14r.Dispose()
     End Sub
 
     ''' <summary>
@@ -589,7 +576,6 @@ Partial Public Class contentPanel
         Dim y As Integer = 16
         Dim x As Integer = 16
         Dim z As Integer = 16
-        Dim f14 As Font = New Font(FontName, 14, FontStyle.Underline, GraphicsUnit.Pixel)
         Dim f12b As Font = New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
         Dim f14r As Font = New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
         Dim f12bb As Font = New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel) 'status
@@ -635,8 +621,6 @@ Partial Public Class contentPanel
                     Else
                         ' Before the first hover, the info label is filled with a default text
                         ' from the parent and made visible once; later paints leave it untouched.
-                        Dim f16 As Font = New Font(FontName, 12, FontStyle.Regular, GraphicsUnit.Pixel)
-                        Dim sz As SizeF = e.Graphics.MeasureString(Title, f14)
                         If Not InfoLabel.Visible Then
                             InfoLabel.Text = MyParent.GetText(12)
                             InfoLabel.TextAlign = ContentAlignment.MiddleCenter
