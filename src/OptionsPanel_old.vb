@@ -54,12 +54,7 @@ Public Class OptionsPanel_old
                     If HasBuy = False And HasServer = False Then Exit Sub
 
                     'Definitionen
-                    Dim ULf As New Font(FontName, 14, FontStyle.Underline, GraphicsUnit.Pixel)
-                    Dim DGf As New Font(FontName, 14, FontStyle.Bold, GraphicsUnit.Pixel)
-                    Dim MFf As New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
-                    Dim GRf As New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
                     Dim BSf As New Font(FontName, 12, FontStyle.Regular, GraphicsUnit.Pixel)
-                    Dim KAf As New Font(FontName, 10, FontStyle.Underline, GraphicsUnit.Pixel)
 
                     ' X, Y and every offset below must stay equal to those in MouseMove and Paint.
                     ' Each handler rebuilds the same layout to find the row under the pointer, so
@@ -229,12 +224,7 @@ Public Class OptionsPanel_old
                 If HasBuy = False And HasServer = False Then Exit Sub
 
                 'Definitionen
-                Dim ULf As New Font(FontName, 14, FontStyle.Underline, GraphicsUnit.Pixel)
-                Dim DGf As New Font(FontName, 14, FontStyle.Bold, GraphicsUnit.Pixel)
-                Dim MFf As New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
-                Dim GRf As New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim BSf As New Font(FontName, 12, FontStyle.Regular, GraphicsUnit.Pixel)
-                Dim KAf As New Font(FontName, 10, FontStyle.Underline, GraphicsUnit.Pixel)
 
                 Dim X As Integer = 128
                 Dim Y As Integer = 10
@@ -372,14 +362,12 @@ Public Class OptionsPanel_old
 
 
                 'Definitionen
-                Dim ULf As New Font(FontName, 14, FontStyle.Underline, GraphicsUnit.Pixel)
                 Dim DGf As New Font(FontName, 14, FontStyle.Bold, GraphicsUnit.Pixel)
 
                 Dim X As Integer = 128
                 Dim Y As Integer = 10
 
                 Dim MFf As New Font(FontName, 12, FontStyle.Bold, GraphicsUnit.Pixel)
-                Dim GRf As New Font(FontName, 14, FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim BSf As New Font(FontName, 12, FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim KAf As New Font(FontName, 10, FontStyle.Underline, GraphicsUnit.Pixel)
 
