@@ -49,7 +49,7 @@ Public Class ColorChangerTests
     End Sub
 
     <Fact>
-    Public Sub HslToRgbCoversEverySector()
+    Public Sub HsbToRgbCoversEverySector()
         Dim expected As Color() = {Color.Red, Color.Yellow, Color.Lime, Color.Cyan, Color.FromArgb(0, 0, 255), Color.Magenta, Color.Red}
         For sector As Integer = 0 To 6
             Dim rgb As ColorChanger.RGB = ColorChanger.HSB_to_RGB(sector * 60, 1, 1)
